@@ -12,7 +12,7 @@ Public Class Launch
 
         ' Add any initialization after the InitializeComponent() call.
         ' Save current directory as the application path
-        AppPath = CurDir() & "\"
+        AppPath = CurDir() & Path.DirectorySeparatorChar
         ' AppPath must be set before this check, because the installer prompt and copy build
         ' their paths from it.
         CheckInstalled()

@@ -112,3 +112,19 @@ ByVal bRegister As Boolean) As Boolean
      RegisterServer = ModuleSucceeded
   End Function
 End Module
+
+Namespace My
+    
+    <Global.Microsoft.VisualBasic.HideModuleNameAttribute(),  _
+     Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+     Global.System.Runtime.CompilerServices.CompilerGeneratedAttribute()>  _
+    Friend Module MySettingsProperty
+        
+        <Global.System.ComponentModel.Design.HelpKeywordAttribute("My.Settings")>  _
+        Friend ReadOnly Property Settings() As Global.PelteBex.My.MySettings
+            Get
+                Return Global.PelteBex.My.MySettings.Default
+            End Get
+        End Property
+    End Module
+End Namespace
