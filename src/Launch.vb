@@ -119,7 +119,7 @@ Public Class Launch
             ' Example: AppPath "C:\Tool\" and ff "C:\Tool\925\a.dat" give "925\a.dat".
             Fname = ff.Replace(AppPath, "")
             Target = My.Computer.FileSystem.SpecialDirectories.AllUsersApplicationData & "\" & Fname
-            If Fname.ToLower = "sit.enc" Then
+            If Path.GetFileName(Fname).ToLower = "sit.enc" Then
                 If Not File.Exists(Target) Then
                     CopyTheFile(ff, Target)
                 End If

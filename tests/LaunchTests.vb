@@ -6,6 +6,7 @@ Public Class LaunchTests
     Implements IDisposable
 
     Private Shared ReadOnly InstallDir As String = AppDomain.CurrentDomain.BaseDirectory.TrimEnd(Path.DirectorySeparatorChar)
+    Private Shared ReadOnly BoardData As String = Path.Combine(FileIO.SpecialDirectories.AllUsersApplicationData, "925")
     Private Form As Launch
 
     Shared Sub New()
@@ -32,6 +33,14 @@ Public Class LaunchTests
         Return CType(Form.Controls(name), T)
     End Function
 
+    Private Shared Function WaitFor(condition As Func(Of Boolean)) As Boolean
+        Dim deadline As Date = Now.AddSeconds(20)
+        Do Until condition() OrElse Now > deadline
+            Threading.Thread.Sleep(100)
+        Loop
+        Return condition()
+    End Function
+
     Private Sub AssertShows(board As String, other As String, ParamArray products As String())
         Assert.Equal(board, Find(Of ComboBox)("BoardBox").Text)
         Dim picture As New Bitmap(Path.Combine(InstallDir, board & ".JPG"))
@@ -56,5 +65,87 @@ Public Class LaunchTests
         AssertShows("926", "925", "Product C", "Product D")
         Find(Of ComboBox)("BoardBox").SelectedIndex = 0
         AssertShows("925", "926", "Product A", "Product B")
+    End Sub
+
+    Private Sub Accept(product As Integer)
+        Find(Of ComboBox)("MenuBox").SelectedIndex = product
+        Find(Of Button)("Go").PerformClick()
+    End Sub
+
+    Private Shared Function Stub(name As String) As String
+        Return File.ReadAllText(Path.Combine(InstallDir, "925", name))
+    End Function
+
+    Private Shared Function Landed(name As String) As String
+        Return File.ReadAllText(Path.Combine(BoardData, name))
+    End Function
+
+    <Fact>
+    Public Sub AcceptLandsTheBoardFilesAndStartsItsTool()
+        Open()
+        If Directory.Exists(BoardData) Then Directory.Delete(BoardData, True)
+        Accept(1)
+        For Each name As String In {"menu_a.txt", "lang_a.txt", "sit.enc", Path.Combine("ENCONFLS", "conf1.enc")}
+            Assert.Equal(Stub(name), Landed(name))
+        Next
+        Assert.Equal(Stub("menu_b.txt"), Landed("menu.txt"))
+        Assert.Equal(Stub("lang_b.txt"), Landed("menu_eng.txt"))
+        Assert.Equal({"Use this software only on", "Product B"}, File.ReadAllLines(Path.Combine(BoardData, "message.txt")))
+        Dim ran As String = Path.Combine(BoardData, "tool-ran.txt")
+        Assert.True(WaitFor(Function() File.Exists(ran) AndAlso File.ReadAllText(ran).Contains("Product B")))
+        Assert.StartsWith("925 programming tool ran", File.ReadAllText(ran))
+        Assert.True(Form.IsDisposed)
+    End Sub
+
+    ''' <summary>Presses Return on the display until the call returns, to answer its message boxes.</summary>
+    Private Shared Sub Answering(click As Action)
+        Dim done As Boolean = False
+        Dim keys = Threading.Tasks.Task.Run(Sub()
+                                                 Do Until done
+                                                     Process.Start("xdotool", "key Return").WaitForExit()
+                                                     Threading.Thread.Sleep(500)
+                                                 Loop
+                                             End Sub)
+        click()
+        done = True
+        keys.Wait()
+    End Sub
+
+    <Fact>
+    Public Sub AcceptWithNoProductOnlySaysSo()
+        Open()
+        If Directory.Exists(BoardData) Then Directory.Delete(BoardData, True)
+        Answering(Sub() Find(Of Button)("Go").PerformClick())
+        Assert.False(Directory.Exists(BoardData))
+        Assert.False(Form.IsDisposed)
+    End Sub
+
+    <Fact>
+    Public Sub AcceptKeepsAnExistingSitEnc()
+        Open()
+        If Directory.Exists(BoardData) Then Directory.Delete(BoardData, True)
+        Directory.CreateDirectory(BoardData)
+        File.WriteAllText(Path.Combine(BoardData, "sit.enc"), "kept")
+        File.WriteAllText(Path.Combine(BoardData, "menu_a.txt"), "old")
+        Accept(0)
+        Assert.Equal("kept", Landed("sit.enc"))
+        Assert.Equal(Stub("menu_a.txt"), Landed("menu_a.txt"))
+    End Sub
+
+    <Fact>
+    Public Sub ViewInstructionsHandsTheFileToIexplore()
+        Open()
+        Dim shown As String = Path.Combine(InstallDir, "iexplore-shown.txt")
+        File.Delete(shown)
+        Find(Of Button)("ViewIntruct").PerformClick()
+        Assert.True(WaitFor(Function() File.Exists(shown) AndAlso File.ReadAllText(shown).EndsWith(vbLf)))
+        Assert.Equal(Path.Combine(InstallDir, "925 Instructions.mht"), File.ReadAllText(shown).TrimEnd())
+    End Sub
+
+    <Fact>
+    Public Sub QuitClosesTheWindow()
+        Open()
+        Find(Of Button)("Cancel").PerformClick()
+        Assert.True(Form.IsDisposed)
     End Sub
 End Class
