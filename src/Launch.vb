@@ -15,7 +15,9 @@ Public Class Launch
         AppPath = CurDir() & Path.DirectorySeparatorChar
         ' AppPath must be set before this check, because the installer prompt and copy build
         ' their paths from it.
-        CheckInstalled()
+        If Not CheckInstalled() Then
+            End
+        End If
 
     End Sub
 
@@ -164,7 +166,7 @@ Public Class Launch
             Return True
         Else
             MsgBox("Press OK to run the VB6SP6 runtime installer.  If you have problems, you can manually run the install from " & AppPath & "Installer\ at anytime prior to hitting the ACCEPT button.")
-            File.Copy(AppPath & "\Installer\vbrun60sp6.exe", My.Computer.FileSystem.SpecialDirectories.AllUsersApplicationData & "\vbrun60sp6.exe")
+            File.Copy(AppPath & "\Installer\vbrun60sp6.exe", My.Computer.FileSystem.SpecialDirectories.AllUsersApplicationData & "\vbrun60sp6.exe", True)
             ' The installer runs on its own; this method does not wait for it.
             Process.Start(My.Computer.FileSystem.SpecialDirectories.AllUsersApplicationData & "\vbrun60sp6.exe")
             MsgBox("Relaunch the application after the VB6 runtime files are installed.")

@@ -148,4 +148,23 @@ Public Class LaunchTests
         Find(Of Button)("Cancel").PerformClick()
         Assert.True(Form.IsDisposed)
     End Sub
+
+    <Fact>
+    Public Sub StartWithoutTheRuntimeRunsTheInstallerOnceAndEnds()
+        Dim folder As String = Path.Combine(Path.GetTempPath(), "PelteBexNoRuntime")
+        If Directory.Exists(folder) Then Directory.Delete(folder, True)
+        Process.Start("cp", "-r """ & InstallDir & """ """ & folder & """").WaitForExit()
+        Process.Start("rm", """" & folder & "/C:\Windows\SYSTEM32\MSVBVM60.dll""").WaitForExit()
+        Dim ran As String = Path.Combine(folder, "vbrun60sp6-ran.txt")
+        For launch As Integer = 1 To 2
+            Dim program As Process = Process.Start(New ProcessStartInfo("mono", "PelteBex.exe") With {.WorkingDirectory = folder, .UseShellExecute = False})
+            Answering(Sub() program.WaitForExit(30000))
+            Assert.True(program.HasExited)
+            Assert.Equal(0, program.ExitCode)
+            Dim launches As Integer = launch
+            Assert.True(WaitFor(Function() File.Exists(ran) AndAlso File.ReadAllLines(ran).Length >= launches))
+            Threading.Thread.Sleep(1000)
+            Assert.Equal(launch, File.ReadAllLines(ran).Length)
+        Next
+    End Sub
 End Class
