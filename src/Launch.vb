@@ -55,14 +55,19 @@ Public Class Launch
 
         'Delete any existing programming files.
         TempDir = My.Computer.FileSystem.SpecialDirectories.AllUsersApplicationData & "\" & BoardBox.Text
-        If Not Directory.Exists(TempDir & BoardBox.Text) Then
+        If Not Directory.Exists(TempDir) Then
             If Not Directory.Exists(TempDir) Then
                 Directory.CreateDirectory(TempDir)
             End If
             Directory.CreateDirectory(TempDir & "\ENCONFLS")
         Else
-            My.Computer.FileSystem.DeleteFile(TempDir & "\ECONFLS\*.*")
-            My.Computer.FileSystem.DeleteFile(TempDir & "\*.*")
+            For Each ff As String In Directory.GetFiles(TempDir & "\ENCONFLS")
+                File.Delete(ff)
+            Next
+            ' An existing sit.enc stays, as CopyMain keeps it.
+            For Each ff As String In Directory.GetFiles(TempDir)
+                If Path.GetFileName(ff).ToLower <> "sit.enc" Then File.Delete(ff)
+            Next
         End If
         'Copy the required programming files to the all users app data path
         CopyMain()

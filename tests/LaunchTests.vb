@@ -121,15 +121,19 @@ Public Class LaunchTests
     End Sub
 
     <Fact>
-    Public Sub AcceptKeepsAnExistingSitEnc()
+    Public Sub AcceptDeletesAnEarlierRunsFilesButKeepsItsSitEnc()
         Open()
         If Directory.Exists(BoardData) Then Directory.Delete(BoardData, True)
-        Directory.CreateDirectory(BoardData)
+        Directory.CreateDirectory(Path.Combine(BoardData, "ENCONFLS"))
         File.WriteAllText(Path.Combine(BoardData, "sit.enc"), "kept")
         File.WriteAllText(Path.Combine(BoardData, "menu_a.txt"), "old")
+        File.WriteAllText(Path.Combine(BoardData, "old.txt"), "old")
+        File.WriteAllText(Path.Combine(BoardData, "ENCONFLS", "old.enc"), "old")
         Accept(0)
         Assert.Equal("kept", Landed("sit.enc"))
         Assert.Equal(Stub("menu_a.txt"), Landed("menu_a.txt"))
+        Assert.False(File.Exists(Path.Combine(BoardData, "old.txt")))
+        Assert.False(File.Exists(Path.Combine(BoardData, "ENCONFLS", "old.enc")))
     End Sub
 
     <Fact>
