@@ -81,10 +81,10 @@ Module Register
 Public Declare Function CallWindowProc Lib "user32" Alias "CallWindowProcA" ( _
 ByVal lpPrevWndFunc As IntPtr, _
 ByVal hWnd As IntPtr, _
-ByVal Msg As Object, _
-ByVal wParam As Object, _
-ByVal lParam As Object _
-) As Long
+ByVal Msg As Integer, _
+ByVal wParam As IntPtr, _
+ByVal lParam As IntPtr _
+) As Integer
 
   Public Function RegisterServer(ByVal hWnd As IntPtr, _
 ByVal DllServerPath As String, _
@@ -107,7 +107,8 @@ ByVal bRegister As Boolean) As Boolean
      End If
 
      ' Call it
-     ModuleSucceeded = (CallWindowProc(cAddress, hWnd, 0L, 0L, 0L) = ERROR_SUCCESS)
+     ' A library that did not load, or lacks the routine, gives a zero handle or address.
+     ModuleSucceeded = hInst <> IntPtr.Zero AndAlso cAddress <> IntPtr.Zero AndAlso (CallWindowProc(cAddress, hWnd, 0, IntPtr.Zero, IntPtr.Zero) = ERROR_SUCCESS)
      FreeLibrary(hInst)
      RegisterServer = ModuleSucceeded
   End Function
