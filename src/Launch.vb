@@ -187,6 +187,7 @@ Public Class Launch
         Dim OldBoard As String
         OldBoard = BoardBox.Text
         ' Each selection swaps the other board's number in the disclaimer for this one.
+        BoardPic.Image?.Dispose()
         Select Case OldBoard
             Case "925"
                 Disclaimer.Text = Replace(Disclaimer.Text, "926", "925")
