@@ -186,8 +186,8 @@ Public Class Launch
     Private Sub BoardBox_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BoardBox.SelectedIndexChanged
         Dim OldBoard As String
         OldBoard = BoardBox.Text
-        ' Each selection swaps the other board's number in the disclaimer for this one.
         BoardPic.Image?.Dispose()
+        ' Each selection swaps the other board's number in the disclaimer for this one.
         Select Case OldBoard
             Case "925"
                 Disclaimer.Text = Replace(Disclaimer.Text, "926", "925")
