@@ -56,9 +56,7 @@ Public Class Launch
         'Delete any existing programming files.
         TempDir = My.Computer.FileSystem.SpecialDirectories.AllUsersApplicationData & "\" & BoardBox.Text
         If Not Directory.Exists(TempDir) Then
-            If Not Directory.Exists(TempDir) Then
-                Directory.CreateDirectory(TempDir)
-            End If
+            Directory.CreateDirectory(TempDir)
             Directory.CreateDirectory(TempDir & "\ENCONFLS")
         Else
             For Each ff As String In Directory.GetFiles(TempDir & "\ENCONFLS")
