@@ -182,11 +182,9 @@ Public Class Launch
     End Sub
 
     Private Sub BoardBox_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BoardBox.SelectedIndexChanged
-        Dim OldBoard As String
-        OldBoard = BoardBox.Text
         BoardPic.Image?.Dispose()
         ' Each selection swaps the other board's number in the disclaimer for this one.
-        Select Case OldBoard
+        Select Case BoardBox.Text
             Case "925"
                 Disclaimer.Text = Replace(Disclaimer.Text, "926", "925")
                 BoardPic.Image = New Bitmap(AppPath & "925.JPG")
