@@ -118,7 +118,7 @@ Public Class Launch
     ''' </summary>
     Sub CopyMain()
         'This sub will copy the needed files into the Documents and Settings, All Users\Application Data\ folder and inits subs
-        Dim ff As String, Source As String, Target As String
+        Dim ff As String, Target As String
         Dim Fname As String
         For Each ff In Directory.GetFiles(AppPath & BoardBox.Text)
             ' Example: AppPath "C:\Tool\" and ff "C:\Tool\925\a.dat" give "925\a.dat".
@@ -156,7 +156,7 @@ Public Class Launch
     ''' False, so the caller must exit.
     ''' </summary>
     Public Function CheckInstalled() As Boolean
-        Dim F1, DirPath As String
+        Dim DirPath As String
 
         ' Version 5.0 is Windows 2000, whose system folder is C:\Winnt.
         If Environment.OSVersion.Version.Major = 5 And Environment.OSVersion.Version.Minor = 0 Then
